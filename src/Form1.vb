@@ -1,0 +1,113 @@
+Public Class Form1
+    
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Icon = My.Resources.MainIcon
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If OpenFileMod.ShowDialog = Windows.Forms.DialogResult.OK Then
+            TextBox1.Text = OpenFileMod.FileName
+        End If
+    End Sub
+
+    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
+
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            TextBox2.Text = OpenFileDialog1.FileName
+        End If
+    End Sub
+
+    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
+
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        ' Both archives are checked before anything is extracted, so a bad path stops the install
+        ' before the working folder is written. A jar is a zip, so the game archive passes this
+        ' check.
+        If Not Ionic.Zip.ZipFile.IsZipFile(TextBox1.Text) Then
+            MsgBox("The File " & TextBox1.Text & " is not a zip file", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Not Zip File")
+            EndProgBar()
+            Exit Sub
+        End If
+        ' Shows 50 after the first check and 100 after the second, then resets before extraction
+        ' starts.
+        ProgBar(50)
+        If Not Ionic.Zip.ZipFile.IsZipFile(TextBox2.Text) Then
+            MsgBox("The File " & TextBox2.Text & " is not a zip file", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Not Zip File")
+            EndProgBar()
+            Exit Sub
+        End If
+
+        ProgBar(100)
+        EndProgBar()
+        'Start Unzip Process
+        Using Mod1 As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(TextBox1.Text)
+            Dim a As Ionic.Zip.ZipEntry
+            For Each a In Mod1
+                ' Mod entries are extracted first and silently overwrite any file already in the
+                ' working folder.
+                a.Extract("C:\Minecraft Mods", Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
+                ProgBarIncrease(5)
+            Next
+        End Using
+        ' These fixed milestones replace whatever the per-entry increments reached.
+        ProgBar(33)
+        Using Main1 As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(TextBox2.Text)
+            Dim a As Ionic.Zip.ZipEntry
+            For Each a In Main1
+                a.Extract("C:\Minecraft Mods")
+                ProgBarIncrease(1)
+            Next
+        End Using
+        ProgBar(66)
+        ' The signature folder is deleted so it is not added back; its signatures would no longer
+        ' match the changed archive contents.
+        Dim folder1 = "C:\Minecraft Mods\META-INF"
+        If My.Computer.FileSystem.DirectoryExists(folder1) Then
+            My.Computer.FileSystem.DeleteDirectory(folder1, FileIO.DeleteDirectoryOption.DeleteAllContents)
+            MsgBox("You have never installed a mod before. As of this the first install will take longer as we have to delete 'META-INF' from 'minecraft.jar'.", MsgBoxStyle.Information, "'META-INF' Found")
+        End If
+
+        Using Main As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(TextBox2.Text)
+            Dim subsets1 As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = _
+            My.Computer.FileSystem.GetFiles("C:\Minecraft Mods")
+            For Each foundFile1 As String In subsets1
+                foundFile1 = "C:\Minecraft Mods" & foundFile1
+            Next
+            Dim subsets2 As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = _
+    My.Computer.FileSystem.GetDirectories("C:\Minecraft Mods")
+            For Each foundFile2 As String In subsets2
+                foundFile2 = "C:\Minecraft Mods" & foundFile2
+            Next
+            Main.AddFiles(subsets1)
+            Main.AddFiles(subsets2)
+
+        End Using
+        ProgBar(100)
+        MsgBox("Mod(s) installed sussefully. Please start minecraft to see if your mod works", MsgBoxStyle.Information, "SUCCESS")
+        EndProgBar()
+    End Sub
+
+    Private Sub EndProgBar()
+        ProgressBar1.Value = 0
+    End Sub
+    Public Sub ProgBar(ByVal percent As Integer)
+        ' Zero takes the same path as EndProgBar.
+        If percent = 0 Then
+            EndProgBar()
+        Else
+            ProgressBar1.Value = percent
+        End If
+    End Sub
+    Public Sub ProgBarIncrease(ByVal percent As Integer)
+        ' Clamped because ProgressBar throws when Value exceeds Maximum. With the default Maximum
+        ' of 100, a value of 98 plus 5 becomes 100.
+        ProgressBar1.Value = Math.Min(ProgressBar1.Maximum, ProgressBar1.Value + percent)
+    End Sub
+
+End Class

@@ -60,20 +60,20 @@ Public Class Form1
         Using Main1 As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(TextBox2.Text)
             Dim a As Ionic.Zip.ZipEntry
             For Each a In Main1
-                a.Extract("C:\Minecraft Mods")
+                a.Extract("C:\Minecraft Mods", Ionic.Zip.ExtractExistingFileAction.DoNotOverwrite)
                 ProgBarIncrease(1)
             Next
         End Using
         ProgBar(66)
         ' The signature folder is deleted so it is not added back; its signatures would no longer
         ' match the changed archive contents.
-        Dim folder1 = "C:\Minecraft Mods\META-INF"
+        Dim folder1 = IO.Path.Combine("C:\Minecraft Mods", "META-INF")
         If My.Computer.FileSystem.DirectoryExists(folder1) Then
             My.Computer.FileSystem.DeleteDirectory(folder1, FileIO.DeleteDirectoryOption.DeleteAllContents)
             MsgBox("You have never installed a mod before. As of this the first install will take longer as we have to delete 'META-INF' from 'minecraft.jar'.", MsgBoxStyle.Information, "'META-INF' Found")
         End If
 
-        Using Main As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(TextBox2.Text)
+        Using Main As New Ionic.Zip.ZipFile
             Dim subsets1 As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = _
             My.Computer.FileSystem.GetFiles("C:\Minecraft Mods")
             For Each foundFile1 As String In subsets1
@@ -84,8 +84,11 @@ Public Class Form1
             For Each foundFile2 As String In subsets2
                 foundFile2 = "C:\Minecraft Mods" & foundFile2
             Next
-            Main.AddFiles(subsets1)
-            Main.AddFiles(subsets2)
+            Main.AddFiles(subsets1, "")
+            For Each foundFile2 As String In subsets2
+                Main.AddDirectory(foundFile2, IO.Path.GetFileName(foundFile2))
+            Next
+            Main.Save(TextBox2.Text)
 
         End Using
         ProgBar(100)

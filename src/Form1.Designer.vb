@@ -52,7 +52,7 @@ Partial Class Form1
         '
         Me.OpenFileDialog1.FileName = "Minecraft.jar"
         Me.OpenFileDialog1.Filter = "Minecraft|minecraft.jar|Java Files|*.jar"
-        Me.OpenFileDialog1.InitialDirectory = "%appdata%\.minecraft\bin"
+        Me.OpenFileDialog1.InitialDirectory = System.Environment.ExpandEnvironmentVariables("%appdata%\.minecraft\bin")
         '
         'Button2
         '

@@ -46,21 +46,21 @@ Public Class Form1
         ProgBar(100)
         EndProgBar()
         'Start Unzip Process
-        Using Mod1 As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(TextBox1.Text)
-            Dim a As Ionic.Zip.ZipEntry
-            For Each a In Mod1
+        Using ModZip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(TextBox1.Text)
+            Dim entry As Ionic.Zip.ZipEntry
+            For Each entry In ModZip
                 ' Mod entries are extracted first and silently overwrite any file already in the
                 ' working folder.
-                a.Extract("C:\Minecraft Mods", Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
+                entry.Extract("C:\Minecraft Mods", Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
                 ProgBarIncrease(5)
             Next
         End Using
         ' These fixed milestones replace whatever the per-entry increments reached.
         ProgBar(33)
-        Using Main1 As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(TextBox2.Text)
-            Dim a As Ionic.Zip.ZipEntry
-            For Each a In Main1
-                a.Extract("C:\Minecraft Mods", Ionic.Zip.ExtractExistingFileAction.DoNotOverwrite)
+        Using GameJar As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(TextBox2.Text)
+            Dim entry As Ionic.Zip.ZipEntry
+            For Each entry In GameJar
+                entry.Extract("C:\Minecraft Mods", Ionic.Zip.ExtractExistingFileAction.DoNotOverwrite)
                 ProgBarIncrease(1)
             Next
         End Using

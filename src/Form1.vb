@@ -67,26 +67,26 @@ Public Class Form1
         ProgBar(66)
         ' The signature folder is deleted so it is not added back; its signatures would no longer
         ' match the changed archive contents.
-        Dim folder1 = IO.Path.Combine("C:\Minecraft Mods", "META-INF")
-        If My.Computer.FileSystem.DirectoryExists(folder1) Then
-            My.Computer.FileSystem.DeleteDirectory(folder1, FileIO.DeleteDirectoryOption.DeleteAllContents)
+        Dim metaInf = IO.Path.Combine("C:\Minecraft Mods", "META-INF")
+        If My.Computer.FileSystem.DirectoryExists(metaInf) Then
+            My.Computer.FileSystem.DeleteDirectory(metaInf, FileIO.DeleteDirectoryOption.DeleteAllContents)
             MsgBox("You have never installed a mod before. As of this the first install will take longer as we have to delete 'META-INF' from 'minecraft.jar'.", MsgBoxStyle.Information, "'META-INF' Found")
         End If
 
         Using Main As New Ionic.Zip.ZipFile
-            Dim subsets1 As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = _
+            Dim files As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = _
             My.Computer.FileSystem.GetFiles("C:\Minecraft Mods")
-            For Each foundFile1 As String In subsets1
-                foundFile1 = "C:\Minecraft Mods" & foundFile1
+            For Each foundFile As String In files
+                foundFile = "C:\Minecraft Mods" & foundFile
             Next
-            Dim subsets2 As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = _
+            Dim folders As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = _
     My.Computer.FileSystem.GetDirectories("C:\Minecraft Mods")
-            For Each foundFile2 As String In subsets2
-                foundFile2 = "C:\Minecraft Mods" & foundFile2
+            For Each foundFolder As String In folders
+                foundFolder = "C:\Minecraft Mods" & foundFolder
             Next
-            Main.AddFiles(subsets1, "")
-            For Each foundFile2 As String In subsets2
-                Main.AddDirectory(foundFile2, IO.Path.GetFileName(foundFile2))
+            Main.AddFiles(files, "")
+            For Each foundFolder As String In folders
+                Main.AddDirectory(foundFolder, IO.Path.GetFileName(foundFolder))
             Next
             Main.Save(TextBox2.Text)
 
